@@ -1,0 +1,3 @@
+Public Class FixedPointForm
+
+End Class

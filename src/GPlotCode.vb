@@ -176,8 +176,8 @@ Module GPlotCode
         DelZr = Delmod * Math.Cos(Delphase)
         DelZi = Delmod * Math.Sin(Delphase)
 
-        ' When n is 0 or less this loop does not run, and Wr, Wi keep whatever the caller passed
-        ' in.
+        ' When n is 0 or less this loop does not run, and G(z) is z itself.
+        Wr = Zr : Wi = Zi
         For Count = 1 To n
             RatEvaluate(DelZr, DelZi, Wr, Wi)
             DelZr = Wr
@@ -697,7 +697,7 @@ Module GPlotCode
         R = NewParse.Parse(GplotForm.txtZZd.Text)
         NewParse.Evaluate(0, 0, Xmin, Ymin)
 
-        Rmax = ZZnRmax
+        Rmax = ZZdRmax
         Zmod = Math.Sqrt(Xmin * Xmin + Ymin * Ymin)
         If Rmax < Zmod Then Rmax = Zmod
 

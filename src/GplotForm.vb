@@ -307,7 +307,7 @@ Public Class GplotForm
             sw.WriteLine("Height=" & Str(PicHeight))
             sw.Close()
             sw.Dispose()
-            HiddenGraph.Save(FunctionFile & ".bmp")
+            HiddenGraph.Save(FunctionFile & ".bmp", Imaging.ImageFormat.Bmp)
         End If
     End Sub
 

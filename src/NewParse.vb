@@ -389,7 +389,7 @@ Module NewParse
                 'flag any right parenthesis as unbalanced
                 If Prn < 0 Then
                     ThisChar = ThisChar - 1
-                    ShowError("Unbalenced parentheses")
+                    ShowError("Unbalanced parentheses")
                 End If
             End If
         Loop

@@ -102,6 +102,20 @@ Module Ui
                         End Sub)
     End Sub
 
+    ''' <summary>The value of a formula at z, as the program parses and evaluates it.</summary>
+    Function Value(formula As String, Optional z As Complex = Nothing) As Complex
+        Dim Wr, Wi As Double
+        Parse(formula)
+        Evaluate(z.Real, z.Imaginary, Wr, Wi)
+        Return New Complex(Wr, Wi)
+    End Function
+
+    Function NewFolder() As String
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
     ''' <summary>G(z) coloured as the program colours it, at the centre of pixel (i, j).</summary>
     Function Expected(i As Integer, j As Integer) As Integer
         Dim Wr, Wi As Double

@@ -43,6 +43,20 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub APlotBelowEpsilonShowsGEqualToZ()
+        Start()
+        PlotF("0", "2", "1", "0", "0", "0.00001")
+        Draw()
+        For i = 1 To HiddenWidth - 2 Step 7
+            For j = 0 To HiddenHeight - 1 Step 5
+                Dim z = PlotFun.GetColor(Xlow + (i + 0.5) * Dx, Yhigh - (j + 0.5) * Dy).ToArgb()
+                Dim left = PlotFun.GetColor(Xlow + (i - 0.5) * Dx, Yhigh - (j + 0.5) * Dy).ToArgb()
+                Assert.Contains(HiddenGraph.GetPixel(i, j).ToArgb(), {z, left})
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub RandomizeDrawsWithinTheLimitsAndPlots()
         Dim f = Start()
         f.btnPostcard.PerformClick()
@@ -146,6 +160,17 @@ Public Class JobTests
         f.txtZd.Text = "-5"
         Leave(f.txtZd)
         Assert.Equal(Color.Red.ToArgb(), HiddenQuickZd.GetPixel(PadX(f.picQuickSetZd, -5, 20), CInt((f.picQuickSetZd.Width - 1) / 2)).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub TheB2PadIsDrawnOnItsOwnScale()
+        Dim f = Start()
+        f.txtZZdMaxMod.Text = "5"
+        Leave(f.txtZZdMaxMod)
+        Dim pad = f.picQuickSetZZd
+        ClickAt(pad, pad.Width \ 2 + 20, pad.Width \ 2)
+        Dim b2 = Value(f.txtZZd.Text)
+        Assert.Equal(Color.Red.ToArgb(), HiddenQuickZZd.GetPixel(PadX(pad, b2.Real, 5), CInt((pad.Width - 1) / 2)).ToArgb())
     End Sub
 
     <Fact>

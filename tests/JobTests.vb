@@ -1,9 +1,10 @@
 ''' <summary>One test for each job of shared/JOBS.md, in its order.</summary>
 Public Class JobTests
 
-    ''' <summary>Where a pad marks the value v (real) on the scale rmax: DrawQuickSet's mapping.</summary>
-    Private Function PadX(pad As PictureBox, v As Double, rmax As Double) As Integer
-        Return CInt(v * (pad.Width - 1) / (2 * rmax) + CInt((pad.Width - 1) / 2))
+    ''' <summary>The colour of the pad's image where DrawQuickSet marks the real value v on the scale rmax.</summary>
+    Private Function PadMark(pad As PictureBox, v As Double, rmax As Double) As Integer
+        Dim c = CInt((pad.Width - 1) / 2)
+        Return CType(pad.Image, Bitmap).GetPixel(CInt(v * (pad.Width - 1) / (2 * rmax) + c), c).ToArgb()
     End Function
 
     <Fact>
@@ -18,7 +19,7 @@ Public Class JobTests
         Assert.Equal(Color.Black.ToArgb(), HiddenQuickZn.GetPixel(c, c).ToArgb())
         Assert.Equal(Color.White.ToArgb(), HiddenQuickZn.GetPixel(c, 3).ToArgb())
         ' B1 = 5 on its pad's 20 scale.
-        Assert.Equal(Color.Red.ToArgb(), HiddenQuickZd.GetPixel(PadX(f.picQuickSetZd, 5, 20), c).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), PadMark(f.picQuickSetZd, 5, 20))
     End Sub
 
     <Fact>
@@ -96,7 +97,7 @@ Public Class JobTests
         Choose(f.ofdLoadFunction, file, Sub() f.tsmOpen.PerformClick())
         Assert.Equal({"1+I", "3", "0", "2", "0.5", "2"}, {f.txtZZn.Text, f.txtZn.Text, f.txtZZd.Text, f.txtZd.Text, f.txtCenter.Text, f.txtHeight.Text})
         Assert.Equal(file, FunctionFile)
-        Assert.Equal(Color.Red.ToArgb(), HiddenQuickZd.GetPixel(PadX(f.picQuickSetZd, 2, 20), CInt((f.picQuickSetZd.Width - 1) / 2)).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), PadMark(f.picQuickSetZd, 2, 20))
         IO.File.WriteAllLines(file, {"Other", "N1=5"})
         Choose(f.ofdLoadFunction, file, Sub() f.tsmOpen.PerformClick())
         Assert.Equal("3", f.txtZn.Text)
@@ -159,7 +160,7 @@ Public Class JobTests
         Assert.Equal("1.1", f.txtZn.Text)
         f.txtZd.Text = "-5"
         Leave(f.txtZd)
-        Assert.Equal(Color.Red.ToArgb(), HiddenQuickZd.GetPixel(PadX(f.picQuickSetZd, -5, 20), CInt((f.picQuickSetZd.Width - 1) / 2)).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), PadMark(f.picQuickSetZd, -5, 20))
     End Sub
 
     <Fact>
@@ -170,7 +171,7 @@ Public Class JobTests
         Dim pad = f.picQuickSetZZd
         ClickAt(pad, pad.Width \ 2 + 20, pad.Width \ 2)
         Dim b2 = Value(f.txtZZd.Text)
-        Assert.Equal(Color.Red.ToArgb(), HiddenQuickZZd.GetPixel(PadX(pad, b2.Real, 5), CInt((pad.Width - 1) / 2)).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), PadMark(pad, b2.Real, 5))
     End Sub
 
     <Fact>

@@ -162,7 +162,8 @@ Module GPlotCode
         ' point.
         LnEps = CDbl(GplotForm.txtLnEps.Text)
         ' Calculate n to keep Delmod in the range LnEps > Delmod > LnEps-lnmod1
-        n = CInt(Int((Lnmod - LnEps) / Lnmod1) + 1)
+        ' At z = 0 Lnmod is -Infinity: n stays 0, so G(0) = 0.
+        If Zmod > 0 Then n = CInt(Int((Lnmod - LnEps) / Lnmod1) + 1)
 
         Delmod = Lnmod - n * Lnmod1
         Delphase = Phase - n * Part1Phase

@@ -105,6 +105,8 @@ Module PlotFun
         Dim Low As Integer
         Dim Sat, Hu As Double
         M = Math.Sqrt(Zr * Zr + Zi * Zi)
+        ' Past a Double's range (Infinity or NaN) the point stays black, as the image is cleared.
+        If Double.IsInfinity(M) Or Double.IsNaN(M) Then Return Color.Black
         ' Magnitudes below 1 are banded linearly and larger ones by their natural log. For |z| =
         ' e^1.5, M = 1.5, giving band 2 with I = 0.
         If M >= 1 Then M = Math.Log(M)

@@ -58,6 +58,28 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub APlotPastADoublesRangeDrawsToTheEndInBlackThere()
+        Dim f = Start()
+        PlotF("1", "1.2", "0", "0", "0", "10")
+        Draw()
+        Assert.Equal("GPlot", f.Text)
+        Dim j = HiddenHeight \ 2, i = HiddenWidth \ 2
+        Assert.Equal(Color.Black.ToArgb(), HiddenGraph.GetPixel(HiddenWidth - 2, j).ToArgb())
+        Assert.Contains(HiddenGraph.GetPixel(i, j).ToArgb(), {Expected(i, j), Expected(i - 1, j)})
+    End Sub
+
+    <Fact>
+    Public Sub APlotThroughZeroDrawsToTheEnd()
+        Dim f = Start()
+        f.txtImageWidth.Text = "131"
+        f.txtImageHeight.Text = "131"
+        f.btnCustom.PerformClick()
+        Draw()
+        Assert.Equal("GPlot", f.Text)
+        Assert.Contains(HiddenGraph.GetPixel(65, 65).ToArgb(), {PlotFun.GetColor(0, 0).ToArgb(), Expected(64, 65)})
+    End Sub
+
+    <Fact>
     Public Sub RandomizeDrawsWithinTheLimitsAndPlots()
         Dim f = Start()
         f.btnPostcard.PerformClick()

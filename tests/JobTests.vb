@@ -246,6 +246,17 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub AReopenedFixedCyclesWindowShowsTheLastSearch()
+        Dim f = Start()
+        PlotF("0", "2", "1", "0")
+        f.btnShowFixedPlot.PerformClick()
+        Cycles.Close()
+        f.btnShowFixedPlot.PerformClick()
+        Cycles.Refresh()
+        Assert.Same(HiddenFixedPlot, Cycles.PicFixedPlot.Image)
+    End Sub
+
+    <Fact>
     Public Sub ImageWindowHoverRecentrePanAndStrips()
         Dim f = Start()
         PlotF("0", "2", "1", "0")

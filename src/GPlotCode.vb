@@ -158,9 +158,8 @@ Module GPlotCode
         Zmod = Math.Sqrt(Zr * Zr + Zi * Zi)
         Lnmod = Math.Log(Zmod)
         Phase = NewParse.Phase(Zr, Zi)
-        ' Read from the form on every call, so non-numeric text makes CDbl throw for each plotted
-        ' point.
-        LnEps = CDbl(GplotForm.txtLnEps.Text)
+        ' Read from the form on every call; Val, as Plot uses, yields 0 for non-numeric text.
+        LnEps = Val(GplotForm.txtLnEps.Text)
         ' Calculate n to keep Delmod in the range LnEps > Delmod > LnEps-lnmod1
         ' At z = 0 Lnmod is -Infinity: n stays 0, so G(0) = 0.
         If Zmod > 0 Then n = CInt(Int((Lnmod - LnEps) / Lnmod1) + 1)
@@ -421,7 +420,7 @@ Module GPlotCode
                 Next Itemp
                 I = I + 1
             Loop While Found = False And I < N
-            If I = N Then
+            If I = N And Found = False Then
                 CycleFound = True
             End If
             Ntemp = Ntemp + 1

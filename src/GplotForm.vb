@@ -955,10 +955,9 @@ Public Class GplotForm
     End Sub
 
     Private Sub btnCustom_Click_1(sender As Object, e As EventArgs) Handles btnCustom.Click
-        ' The assignment converts the text, and non-numeric text raises an error here. The size is
-        ' then clamped to 1 to 4000 per side.
-        HiddenWidth = txtImageWidth.Text
-        HiddenHeight = txtImageHeight.Text
+        ' Val yields 0 for non-numeric text. The size is then clamped to 1 to 4000 per side.
+        HiddenWidth = Val(txtImageWidth.Text)
+        HiddenHeight = Val(txtImageHeight.Text)
         If HiddenWidth < 1 Then HiddenWidth = 1
         If HiddenHeight < 1 Then HiddenHeight = 1
         If HiddenWidth > 4000 Then HiddenWidth = 4000
@@ -1047,8 +1046,8 @@ Public Class GplotForm
     End Sub
 
     Private Sub txtLnEps_LostFocus(sender As Object, e As EventArgs) Handles txtLnEps.LostFocus
-        ' CDbl raises an error on non-numeric text, unlike the Val used when plotting.
-        LnEps = CDbl(txtLnEps.Text)
+        ' Val, as used when plotting, yields 0 for non-numeric text.
+        LnEps = Val(txtLnEps.Text)
 
     End Sub
 
@@ -1068,7 +1067,7 @@ Public Class GplotForm
 
     Private Sub txtZZnMaxMod_LostFocus(sender As Object, e As EventArgs) Handles txtZZnMaxMod.LostFocus
         txtZZn.BackColor = SystemColors.Window
-        ZZnRmax = CDbl(txtZZnMaxMod.Text)    'max modulus of A2
+        ZZnRmax = Val(txtZZnMaxMod.Text)    'max modulus of A2
     End Sub
 
     Private Sub txtZZnMaxMod_TextChanged(sender As Object, e As EventArgs) Handles txtZZnMaxMod.TextChanged
@@ -1081,7 +1080,7 @@ Public Class GplotForm
 
     Private Sub txtZnMaxMod_LostFocus(sender As Object, e As EventArgs) Handles txtZnMaxMod.LostFocus
         txtZn.BackColor = SystemColors.Window
-        ZnRmax = CDbl(txtZnMaxMod.Text)    'max modulus of A1
+        ZnRmax = Val(txtZnMaxMod.Text)    'max modulus of A1
     End Sub
 
     Private Sub txtZnMaxMod_TextChanged(sender As Object, e As EventArgs) Handles txtZnMaxMod.TextChanged
@@ -1094,7 +1093,7 @@ Public Class GplotForm
 
     Private Sub txtZnMinMod_LostFocus(sender As Object, e As EventArgs) Handles txtZnMinMod.LostFocus
         txtZn.BackColor = SystemColors.Window
-        ZnRmin = CDbl(txtZnMinMod.Text)    'min modulus of A1
+        ZnRmin = Val(txtZnMinMod.Text)    'min modulus of A1
     End Sub
 
     Private Sub txtZnMinMod_TextChanged(sender As Object, e As EventArgs) Handles txtZnMinMod.TextChanged
@@ -1107,7 +1106,7 @@ Public Class GplotForm
 
     Private Sub txtZZdMaxMod_LostFocus(sender As Object, e As EventArgs) Handles txtZZdMaxMod.LostFocus
         txtZZd.BackColor = SystemColors.Window
-        ZZdRmax = CDbl(txtZZdMaxMod.Text)   'max modulus of B2
+        ZZdRmax = Val(txtZZdMaxMod.Text)   'max modulus of B2
     End Sub
 
     Private Sub txtZZdMaxMod_TextChanged(sender As Object, e As EventArgs) Handles txtZZdMaxMod.TextChanged
@@ -1120,7 +1119,7 @@ Public Class GplotForm
 
     Private Sub txtZdMaxMod_LostFocus(sender As Object, e As EventArgs) Handles txtZdMaxMod.LostFocus
         txtZd.BackColor = SystemColors.Window
-        ZdRmax = CDbl(txtZdMaxMod.Text)   'max modulus of B1
+        ZdRmax = Val(txtZdMaxMod.Text)   'max modulus of B1
     End Sub
 
     Private Sub txtZdMaxMod_TextChanged(sender As Object, e As EventArgs) Handles txtZdMaxMod.TextChanged

@@ -182,6 +182,8 @@ Public Class ImageForm
 
             ' This clamps those leftover bottom pixels onto the last point.
             If L1 >= NCycle1 Then L1 = NCycle1 - 1
+            ' A drag held above the strip gives a negative Y, clamped onto the first point.
+            If L1 < 0 Then L1 = 0
 
             ' Cfr1 and Cfi1 are read from 1, so band 0 maps to element 1.
             CFr = Cfr1(L1 + 1)
@@ -247,6 +249,7 @@ Public Class ImageForm
             L1 = Int(e.Y / L1)
 
             If L1 >= NCycle2 Then L1 = NCycle2 - 1
+            If L1 < 0 Then L1 = 0
 
 
             CFr = Cfr2(L1 + 1)

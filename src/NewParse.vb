@@ -546,6 +546,8 @@ Module NewParse
                         Qr = (1 - WW * WW - Temp * Temp) / Den
                         Qi = 2 * WW / Den
                         Logf(Qr, Qi, WW, Temp)
+                        ' Logf's phase past π is taken as negative (principal branch): ATN(-1) = -π/4.
+                        If Temp > Math.PI Then Temp -= 2 * Math.PI
                         pkStack(Z) = Temp / 2
                         pkStack2(Z) = -WW / 2
                 End Select

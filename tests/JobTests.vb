@@ -161,6 +161,10 @@ Public Class JobTests
         f.btnCustom.PerformClick()
         Assert.Equal(New Size(4000, 1), HiddenGraph.Size)
         Assert.Equal({"4000", "1"}, {f.txtImageWidth.Text, f.txtImageHeight.Text})
+        f.txtImageWidth.Text = ""
+        f.txtImageHeight.Text = "x"
+        f.btnCustom.PerformClick()
+        Assert.Equal(New Size(1, 1), HiddenGraph.Size)
     End Sub
 
     <Fact>
@@ -210,6 +214,15 @@ Public Class JobTests
         f.txtLnEps.Text = "-20"
         Leave(f.txtLnEps)
         Assert.Equal(-20.0, LnEps)
+        ' A box left empty or mistyped reads as 0, as Plot reads Ln(Epsilon), and a plot still draws.
+        f.txtLnEps.Text = "x"
+        Leave(f.txtLnEps)
+        f.txtZdMaxMod.Text = ""
+        Leave(f.txtZdMaxMod)
+        Assert.Equal({0.0, 0.0}, {LnEps, ZdRmax})
+        PlotF("0", "2", "1", "0")
+        Draw()
+        Assert.Equal("GPlot", f.Text)
         f.chkPolar.Checked = False
         Assert.False(PolarCoordinates)
         f.btnReset.PerformClick()
@@ -280,6 +293,11 @@ Public Class JobTests
         Raise(Picture.picFixed1, "MouseMove", At(5, 5))
         Assert.Equal("Fixed Point", Picture.lblImageData1.Text)
         Assert.Equal(0, Complex.Abs(Value(Picture.lblImageData2.Text) - New Complex(Cfr1(1), Cfi1(1))), 4)
+        ' A drag held from a strip to far above it shows the strip's first point.
+        Raise(Picture.picFixed1, "MouseMove", At(5, -500))
+        Assert.Equal(0, Complex.Abs(Value(Picture.lblImageData2.Text) - New Complex(Cfr1(1), Cfi1(1))), 4)
+        Raise(Picture.picFixed2, "MouseMove", At(5, -500))
+        Assert.Equal(0, Complex.Abs(Value(Picture.lblImageData2.Text) - New Complex(Cfr2(1), Cfi2(1))), 4)
         Picture.picFixed1.Visible = False
         Raise(Picture.picFixed1, "DoubleClick", EventArgs.Empty)
         Assert.True(Picture.picFixed1.Visible)

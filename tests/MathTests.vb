@@ -53,6 +53,17 @@ Public Class MathTests
     End Sub
 
     <Fact>
+    Public Sub AnOrbitThatReachesTheFirstCycleOnTheLastPassIsNoSecondCycle()
+        ' f(z) = 1.00002z moves a point by less than Same's tolerance. With the first cycle put at
+        ' the third iterate of the search's start, its one pass reaches it at the second.
+        SetF(0, 1.00002, 0, 0)
+        Rnd(-1) : Randomize(5)
+        Cfr1(1) = (2 * Rnd() - 1) * 0.01 * 1.00002 ^ 3 : Cfi1(1) = (2 * Rnd() - 1) * 0.01 * 1.00002 ^ 3
+        Rnd(-1) : Randomize(5)
+        Assert.False(GetCycle2(1))
+    End Sub
+
+    <Fact>
     Public Sub GetColorBandsTheModulusAndHuesTheArgument()
         ' |z| = e^1.5 on the positive axis starts band 2 with hue 0; -1 is band 0 with hue 0.5.
         Assert.Equal(Color.FromArgb(153, 107, 107).ToArgb(), PlotFun.GetColor(Math.Exp(1.5), 0).ToArgb())

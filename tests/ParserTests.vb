@@ -40,6 +40,7 @@ Public Class ParserTests
         Near(Math.Cosh(1), "COS(I)")
         Near(New Complex(0, Math.Tanh(1)), "TAN(I)")
         Near(Math.PI / 4, "ATN(1)")
+        Near(-Math.PI / 4, "ATN(-1)")
         Near(New Complex(0, 0.5 * Math.Log(3)), "ATN(0.5I)")
     End Sub
 

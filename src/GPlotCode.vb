@@ -257,6 +257,7 @@ Module GPlotCode
                 For J = Ystart To Yend
                     G.DrawLine(P, 0, J, ImageForm.picFixed1.Width, J)
                 Next J
+                P.Dispose()
             Next I
             G.Dispose()
 
@@ -304,6 +305,7 @@ Module GPlotCode
                         G.DrawLine(P, 0, J, ImageForm.picFixed2.Width, J)
 
                     Next J
+                    P.Dispose()
                 Next I
                 G.Dispose()
 
@@ -338,6 +340,7 @@ Module GPlotCode
                 Colour = PlotFun.GetColor(Cfr1(I), Cfi1(I))
                 P = New Pen(Colour, 2)
                 G.DrawLine(P, CyclePointR - 2, CyclePointI, CyclePointR + 2, CyclePointI)
+                P.Dispose()
             Next I
             If FixedCycle2 = True Then
                 For I = 1 To NCycle2
@@ -346,6 +349,7 @@ Module GPlotCode
                     Colour = PlotFun.GetColor(Cfr2(I), Cfi2(I))
                     P = New Pen(Colour, 2)
                     G.DrawLine(P, CyclePointR, CyclePointI - 2, CyclePointR, CyclePointI + 2)
+                    P.Dispose()
                 Next I
             End If
             G.Dispose()
@@ -503,6 +507,7 @@ Module GPlotCode
             ColorPen = PlotFun.GetColor(Wr, Wi)
             P = New Pen(ColorPen, 1)
             G.DrawLine(P, I, Jrow, I + 1, Jrow)
+            P.Dispose()
         Next Count
         ' J counts calls, not rows; plotting is flagged finished after Jmax + 1 calls of Imax
         ' points each.
@@ -564,6 +569,7 @@ Module GPlotCode
                     P = New Pen(Color.White, 1)
                     G.DrawLine(P, X, Y, X + 1, Y)
                 End If
+                P.Dispose()
 
             Next X
 
@@ -574,6 +580,7 @@ Module GPlotCode
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)
+        P.Dispose()
         GplotForm.picQuickSetZn.Image = HiddenQuickZn
         G.Dispose()
         GplotForm.picQuickSetZn.Visible = True
@@ -616,6 +623,7 @@ Module GPlotCode
                     P = New Pen(Color.White, 1)
                     G.DrawLine(P, X, Y, X + 1, Y)
                 End If
+                P.Dispose()
 
             Next X
 
@@ -626,6 +634,7 @@ Module GPlotCode
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)
+        P.Dispose()
         GplotForm.picQuickSetZZn.Image = HiddenQuickZZn
         G.Dispose()
         GplotForm.picQuickSetZZn.Visible = True
@@ -669,6 +678,7 @@ Module GPlotCode
                     P = New Pen(Color.White, 1)
                     G.DrawLine(P, X, Y, X + 1, Y)
                 End If
+                P.Dispose()
 
             Next X
 
@@ -679,6 +689,7 @@ Module GPlotCode
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)
+        P.Dispose()
         GplotForm.picQuickSetZd.Image = HiddenQuickZd
         G.Dispose()
         GplotForm.picQuickSetZd.Visible = True
@@ -721,6 +732,7 @@ Module GPlotCode
                     P = New Pen(Color.White, 1)
                     G.DrawLine(P, X, Y, X + 1, Y)
                 End If
+                P.Dispose()
 
             Next X
 
@@ -731,6 +743,7 @@ Module GPlotCode
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)
+        P.Dispose()
         GplotForm.picQuickSetZZd.Image = HiddenQuickZZd
         G.Dispose()
         GplotForm.picQuickSetZZd.Visible = True

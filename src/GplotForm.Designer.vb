@@ -161,12 +161,12 @@ Partial Class GplotForm
         'ofdLoadFunction
         '
         Me.ofdLoadFunction.Filter = "Gplot Files|*.gpf"
-        Me.ofdLoadFunction.InitialDirectory = """C:\Users\SampleUser\GplotImages"""
+        Me.ofdLoadFunction.InitialDirectory = "C:\Users\SampleUser\GplotImages"
         '
         'sfdSaveImageAndFunction
         '
         Me.sfdSaveImageAndFunction.Filter = "Windows Bitmaps|*.bmp"
-        Me.sfdSaveImageAndFunction.InitialDirectory = """C:\Users\SampleUser\GplotImages"""
+        Me.sfdSaveImageAndFunction.InitialDirectory = "C:\Users\SampleUser\GplotImages"
         '
         'btnShowFixedPlot
         '

@@ -324,11 +324,10 @@ Public Class GplotForm
                 Dim lft As String
                 Dim rght As String
                 Do While Not ThisString Is Nothing
-                    ' Every line after the header must contain "=". The split is at the first one,
-                    ' so a value may itself contain "=". Unknown keys are ignored, and a repeated
-                    ' key keeps its last value.
+                    ' The split is at the first "=", so a value may itself contain "=". Unknown keys,
+                    ' and lines without "=", are ignored, and a repeated key keeps its last value.
                     loc = InStr(ThisString, "=")
-                    lft = Strings.Left(ThisString, loc - 1)
+                    lft = Strings.Left(ThisString, Math.Max(loc - 1, 0))
                     rght = Strings.Right(ThisString, Len(ThisString) - loc)
                     Select Case lft
                         Case "N2" : txtZZn.Text = rght
@@ -1024,7 +1023,7 @@ Public Class GplotForm
         txtZZn.BackColor = SystemColors.Window
         txtZn.BackColor = SystemColors.Window
         txtZZd.BackColor = SystemColors.Window
-        txtZZd.BackColor = SystemColors.Window
+        txtZd.BackColor = SystemColors.Window
         grpOptions.Visible = False
         txtZZnMaxMod.Enabled = False
         txtZnMaxMod.Enabled = False
@@ -1041,8 +1040,8 @@ Public Class GplotForm
         txtZZn.BackColor = SystemColors.Window
         txtZn.BackColor = SystemColors.Window
         txtZZd.BackColor = SystemColors.Window
-        txtZZd.BackColor = SystemColors.Window
-        Visible = False
+        txtZd.BackColor = SystemColors.Window
+        grpOptions.Visible = False
     End Sub
 
     Private Sub txtLnEps_LostFocus(sender As Object, e As EventArgs) Handles txtLnEps.LostFocus

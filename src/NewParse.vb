@@ -2,7 +2,6 @@ Module NewParse
     Public Instring As String
     Public LastChar As Integer
     Public ThisChar As Integer
-    Private chars2() As Char = {"%"c, "&"c, "@"c}
     ''' <summary>
     ''' Priority1 is a token's priority while it sits on the operator stack; Priority2 is its
     ''' priority when it arrives. Both are indexed by token code: 1 unary plus, 2 negate, 3 +, 4 -,
@@ -55,7 +54,7 @@ Module NewParse
                 If OperandExpected Then
                     ' NF is 0 before a decimal point and 1 after it, so Expnt counts the digits
                     ' after the point: "12.34" gives 1234 with Expnt 2, hence 12.34.
-                    NF = False
+                    NF = 0
                     ThisDouble = 0
                     Expnt = 0
                     ch = Mid(Instring, ThisChar, 1)
@@ -102,7 +101,7 @@ Module NewParse
             Case "P"
                 If (Mid(Instring, ThisChar, 2) = "PI") Then
                     If OperandExpected Then
-                        ThisConstr = 3.14159265358979
+                        ThisConstr = Pi
                         ThisConsti = 0
                         GetNextToken = -1
                         OperandExpected = False
@@ -279,9 +278,8 @@ Module NewParse
         Dim Tkn, Prn As Integer 'variable token, variable parenthesis
         Dim Sp As Integer 'stack pointer
         Dim pkStack(50) As Integer 'stack for intermediate storage
-        Dim Pstr As String
         Dim Pos As Integer
-        Dim PosIrap As Integer
+        Dim PosE As Integer
         'Preprocess string to change things like EI*3 to E^(I*3)
         'not fully satisfactory, this works for EI*3 but
         'fails on E2*3
@@ -292,15 +290,14 @@ Module NewParse
         Pos = 1
         ' Every E not starting "EXP(" is replaced by "*10^", so "2E3" becomes "2*10^3". The search
         ' resumes after the replaced position, and the inserted text holds no E.
-        PosIrap = InStr(Pos, Instring, "E")
-        Do While PosIrap
-            If Mid(Instring, PosIrap, 4) <> "EXP(" Then
-                Pstr = Left(Instring, PosIrap - 1) + "*10^" + Right(Instring, LastChar - PosIrap)
-                Instring = Pstr
+        PosE = InStr(Pos, Instring, "E")
+        Do While PosE
+            If Mid(Instring, PosE, 4) <> "EXP(" Then
+                Instring = Left(Instring, PosE - 1) + "*10^" + Right(Instring, LastChar - PosE)
                 LastChar = Len(Instring)
             End If
-            Pos = PosIrap + 1
-            PosIrap = InStr(Pos, Instring, "E")
+            Pos = PosE + 1
+            PosE = InStr(Pos, Instring, "E")
         Loop
         ' Parsing starts at the first non-space character and expects an operand. An empty or
         ' all-blank formula skips the loop and succeeds with nothing to evaluate.
@@ -423,15 +420,15 @@ Module NewParse
     Function Phase(ByVal X As Double, ByVal y As Double) As Double
         If X = 0 Then
             If y > 0 Then
-                Phase = 1.570796326794895
+                Phase = Pi / 2
             Else
-                Phase = -1.570796326794895
+                Phase = -Pi / 2
             End If
         Else
             Phase = Math.Atan(y / X)
         End If
-        If X < 0 Then Phase += 3.14159265358979
-        If Phase < 0 Then Phase += 6.28318530717958
+        If X < 0 Then Phase += Pi
+        If Phase < 0 Then Phase += 2 * Pi
     End Function
     Sub Logf(ByVal Zr As Double, ByVal Zi As Double, ByRef Wr As Double, ByRef Wi As Double)
         ' Half of ln(x²+y²) is ln|z| without a square root; with Phase the imaginary part lies in
@@ -456,7 +453,7 @@ Module NewParse
         Dim pkStack2(30) As Double ' imaginary part stack
         Dim Qr, Qi, Temp, WW As Double
         Dim Den As Double
-        Dim Z As Integer = 0
+        Dim Sp As Integer = 0
 
         ' Token 0 reads index 0, so every z in the formula gets the current input.
         Cr(0) = Zr 'set all occurences of variable z in program to zr + zi
@@ -464,92 +461,92 @@ Module NewParse
 
         For I As Integer = 1 To rpIndx
             If rpStack(I) <= 0 Then ' is it a constant
-                Z += 1
-                pkStack(Z) = Cr(-rpStack(I))
-                pkStack2(Z) = Ci(-rpStack(I))
+                Sp += 1
+                pkStack(Sp) = Cr(-rpStack(I))
+                pkStack2(Sp) = Ci(-rpStack(I))
             Else
                 ' Token 1 (unary plus) has no case and leaves the value unchanged; token 9 never
                 ' reaches the output.
                 Select Case rpStack(I)
                     Case 2 'Negate
-                        pkStack(Z) = -pkStack(Z)
-                        pkStack2(Z) = -pkStack2(Z)
+                        pkStack(Sp) = -pkStack(Sp)
+                        pkStack2(Sp) = -pkStack2(Sp)
                     Case 3
-                        Z -= 1
-                        pkStack(Z) += pkStack(Z + 1)
-                        pkStack2(Z) += pkStack2(Z + 1)
+                        Sp -= 1
+                        pkStack(Sp) += pkStack(Sp + 1)
+                        pkStack2(Sp) += pkStack2(Sp + 1)
                     Case 4
-                        Z -= 1
-                        pkStack(Z) -= pkStack(Z + 1)
-                        pkStack2(Z) -= pkStack2(Z + 1)
+                        Sp -= 1
+                        pkStack(Sp) -= pkStack(Sp + 1)
+                        pkStack2(Sp) -= pkStack2(Sp + 1)
                     Case 5
-                        Z -= 1
+                        Sp -= 1
                         ' (a+bi)(c+di) = (ac-bd) + (ad+bc)i. Den holds the real part so that
-                        ' pkStack(Z) is still unchanged when the imaginary part is computed.
-                        Den = pkStack(Z) * pkStack(Z + 1) - pkStack2(Z) * pkStack2(Z + 1)
-                        pkStack2(Z) = pkStack(Z) * pkStack2(Z + 1) + pkStack2(Z) * pkStack(Z + 1)
-                        pkStack(Z) = Den
+                        ' pkStack(Sp) is still unchanged when the imaginary part is computed.
+                        Den = pkStack(Sp) * pkStack(Sp + 1) - pkStack2(Sp) * pkStack2(Sp + 1)
+                        pkStack2(Sp) = pkStack(Sp) * pkStack2(Sp + 1) + pkStack2(Sp) * pkStack(Sp + 1)
+                        pkStack(Sp) = Den
                     Case 6
-                        Z -= 1
+                        Sp -= 1
                         ' (a+bi)/(c+di) = ((ac+bd) + (bc-ad)i)/(c²+d²); a zero divisor gives
                         ' Infinity or NaN rather than an exception.
-                        Den = pkStack(Z + 1) ^ 2 + pkStack2(Z + 1) ^ 2
-                        Qr = (pkStack(Z) * pkStack(Z + 1) + pkStack2(Z) * pkStack2(Z + 1)) / Den
-                        Qi = (pkStack2(Z) * pkStack(Z + 1) - pkStack(Z) * pkStack2(Z + 1)) / Den
-                        pkStack(Z) = Qr
-                        pkStack2(Z) = Qi
+                        Den = pkStack(Sp + 1) ^ 2 + pkStack2(Sp + 1) ^ 2
+                        Qr = (pkStack(Sp) * pkStack(Sp + 1) + pkStack2(Sp) * pkStack2(Sp + 1)) / Den
+                        Qi = (pkStack2(Sp) * pkStack(Sp + 1) - pkStack(Sp) * pkStack2(Sp + 1)) / Den
+                        pkStack(Sp) = Qr
+                        pkStack2(Sp) = Qi
 
                         '------ log then exp method -----
                     Case 7
                         ' z^w = exp(w log z), using the [0, 2π) branch of Logf.
-                        Z -= 1
-                        Logf(pkStack(Z), pkStack2(Z), Qr, Qi)
-                        WW = Qr * pkStack(Z + 1) - Qi * pkStack2(Z + 1)
-                        Temp = Qr * pkStack2(Z + 1) + Qi * pkStack(Z + 1)
+                        Sp -= 1
+                        Logf(pkStack(Sp), pkStack2(Sp), Qr, Qi)
+                        WW = Qr * pkStack(Sp + 1) - Qi * pkStack2(Sp + 1)
+                        Temp = Qr * pkStack2(Sp + 1) + Qi * pkStack(Sp + 1)
                         Expf(WW, Temp, Qr, Qi)
-                        pkStack(Z) = Qr
-                        pkStack2(Z) = Qi
+                        pkStack(Sp) = Qr
+                        pkStack2(Sp) = Qi
                     Case 10
-                        Expf(pkStack(Z), pkStack2(Z), Qr, Qi)
-                        pkStack(Z) = Qr
-                        pkStack2(Z) = Qi
+                        Expf(pkStack(Sp), pkStack2(Sp), Qr, Qi)
+                        pkStack(Sp) = Qr
+                        pkStack2(Sp) = Qi
                     Case 11
-                        Logf(pkStack(Z), pkStack2(Z), Qr, Qi)
-                        pkStack(Z) = Qr
-                        pkStack2(Z) = Qi
+                        Logf(pkStack(Sp), pkStack2(Sp), Qr, Qi)
+                        pkStack(Sp) = Qr
+                        pkStack2(Sp) = Qi
                     Case 12
                         ' sin z = (e^(iz) - e^(-iz))/(2i); with z = x+iy, e^(iz) is Expf(-y, x).
-                        Expf(-pkStack2(Z), pkStack(Z), Qr, Qi)
-                        Expf(pkStack2(Z), -pkStack(Z), WW, Temp)
-                        pkStack(Z) = (Qi - Temp) / 2
-                        pkStack2(Z) = (WW - Qr) / 2
+                        Expf(-pkStack2(Sp), pkStack(Sp), Qr, Qi)
+                        Expf(pkStack2(Sp), -pkStack(Sp), WW, Temp)
+                        pkStack(Sp) = (Qi - Temp) / 2
+                        pkStack2(Sp) = (WW - Qr) / 2
                     Case 13
                         ' cos z = (e^(iz) + e^(-iz))/2.
-                        Expf(-pkStack2(Z), pkStack(Z), Qr, Qi)
-                        Expf(pkStack2(Z), -pkStack(Z), WW, Temp)
-                        pkStack(Z) = (Qr + WW) / 2
-                        pkStack2(Z) = (Qi + Temp) / 2
+                        Expf(-pkStack2(Sp), pkStack(Sp), Qr, Qi)
+                        Expf(pkStack2(Sp), -pkStack(Sp), WW, Temp)
+                        pkStack(Sp) = (Qr + WW) / 2
+                        pkStack2(Sp) = (Qi + Temp) / 2
                     Case 14
                         ' With e = e^(2iz), tan z = -i(e-1)/(e+1), expanded into real and
                         ' imaginary parts.
-                        Expf(-2 * pkStack2(Z), 2 * pkStack(Z), Qr, Qi)
+                        Expf(-2 * pkStack2(Sp), 2 * pkStack(Sp), Qr, Qi)
                         Den = (Qr + 1) ^ 2 + Qi * Qi
                         WW = 2 * Qi / Den
                         Temp = (1 - Qr * Qr - Qi * Qi) / Den
-                        pkStack(Z) = WW
-                        pkStack2(Z) = Temp
+                        pkStack(Sp) = WW
+                        pkStack2(Sp) = Temp
                     Case 15
                         ' ATAN...
-                        WW = pkStack(Z)
-                        Temp = pkStack2(Z)
+                        WW = pkStack(Sp)
+                        Temp = pkStack2(Sp)
                         Den = (1 + Temp) ^ 2 + WW ^ 2
                         Qr = (1 - WW * WW - Temp * Temp) / Den
                         Qi = 2 * WW / Den
                         Logf(Qr, Qi, WW, Temp)
                         ' Logf's phase past π is taken as negative (principal branch): ATN(-1) = -π/4.
-                        If Temp > Math.PI Then Temp -= 2 * Math.PI
-                        pkStack(Z) = Temp / 2
-                        pkStack2(Z) = -WW / 2
+                        If Temp > Pi Then Temp -= 2 * Pi
+                        pkStack(Sp) = Temp / 2
+                        pkStack2(Sp) = -WW / 2
                 End Select
             End If
         Next I

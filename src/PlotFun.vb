@@ -6,7 +6,6 @@ Module PlotFun
     Public PolarCoordinates As Boolean  ' The picture is/not in polar coordinates
     Public ArgMin As Double               ' The minimum value of the Modulus/Argument on the plot
     Public Pic As PictureBox
-    Const Pi As Double = 3.14159265358979
 
     Private Function Phase1(ByVal X As Double, ByVal y As Double) As Double
         ' Calculates the phase for the point z=(x,y), the result is in the range [0,2pi] instead of [-pi,+pi].
@@ -62,8 +61,8 @@ Module PlotFun
     Private Function IHS(ByVal Inten As Double, ByVal Hue As Double, ByVal Sat As Double) As Color
         ' Calculates the HSI function and returns its value
         ' These are the formulas for HSI
-        Dim min As Integer = Inten * 255
-        Dim I As Integer = min * (1 - Sat)
+        Dim MaxLevel As Integer = Inten * 255
+        Dim MinLevel As Integer = MaxLevel * (1 - Sat)
         Dim R, G, B, H As Integer
         Dim F As Double = 6 * Hue
         ' A hue of 1 wraps to 0 so H stays within cases 0 to 5.
@@ -72,38 +71,38 @@ Module PlotFun
         F -= H
         Select Case H
             Case 0
-                R = min
-                G = Math.Round(min * Sat * F * F * (3 - 2 * F)) + I
-                B = I
+                R = MaxLevel
+                G = Math.Round(MaxLevel * Sat * F * F * (3 - 2 * F)) + MinLevel
+                B = MinLevel
             Case 1
-                G = min
-                R = Math.Round(min * Sat * (1 + F * F * (2 * F - 3))) + I
-                B = I
+                G = MaxLevel
+                R = Math.Round(MaxLevel * Sat * (1 + F * F * (2 * F - 3))) + MinLevel
+                B = MinLevel
             Case 2
-                G = min
-                B = Math.Round(min * Sat * F * F * (3 - 2 * F)) + I
-                R = I
+                G = MaxLevel
+                B = Math.Round(MaxLevel * Sat * F * F * (3 - 2 * F)) + MinLevel
+                R = MinLevel
             Case 3
-                B = min
-                G = Math.Round(min * Sat * (1 + F * F * (2 * F - 3))) + I
-                R = I
+                B = MaxLevel
+                G = Math.Round(MaxLevel * Sat * (1 + F * F * (2 * F - 3))) + MinLevel
+                R = MinLevel
             Case 4
-                B = min
-                R = Math.Round(min * Sat * F * F * (3 - 2 * F)) + I
-                G = I
+                B = MaxLevel
+                R = Math.Round(MaxLevel * Sat * F * F * (3 - 2 * F)) + MinLevel
+                G = MinLevel
             Case 5
-                R = min
-                B = Math.Round(min * Sat * (1 + F * F * (2 * F - 3))) + I
-                G = I
+                R = MaxLevel
+                B = Math.Round(MaxLevel * Sat * (1 + F * F * (2 * F - 3))) + MinLevel
+                G = MinLevel
         End Select
         Return (Color.FromArgb(255, R, G, B))
     End Function
 
     Public Function GetColor(ByVal Zr As Double, ByVal Zi As Double) As Color
         ' Returns the appropriate color for the point Zr+I*Zi
-        Dim M, SatDifference, I As Double
+        Dim M, Sat, I As Double
         Dim Low As Integer
-        Dim Sat, Hu As Double
+        Dim Inten, Hu As Double
         M = Math.Sqrt(Zr * Zr + Zi * Zi)
         ' Past a Double's range (Infinity or NaN) the point stays black, as the image is cleared.
         If Double.IsInfinity(M) Or Double.IsNaN(M) Then Return Color.Black
@@ -117,22 +116,20 @@ Module PlotFun
         ' Select different regions
         Select Case Low
             Case 0
-                Sat = 0.99
-                SatDifference = 0.99 - 0.69 * I
+                Inten = 0.99
+                Sat = 0.99 - 0.69 * I
             Case 1
-                Sat = 0.99 - 0.39 * I
-                SatDifference = 0.3
+                Inten = 0.99 - 0.39 * I
+                Sat = 0.3
             Case 2
-                Sat = 0.6
-                SatDifference = 0.99 - 0.69 * (1 - I)
+                Inten = 0.6
+                Sat = 0.99 - 0.69 * (1 - I)
             Case 3
-                Sat = 0.99 - 0.39 * (1 - I)
-                SatDifference = 0.99
+                Inten = 0.99 - 0.39 * (1 - I)
+                Sat = 0.99
         End Select
         Hu = Hue(Phase1(Zr, Zi))
-        ' Sat is passed as the intensity and SatDifference as the saturation, matching the IHS
-        ' parameter order.
-        Return (IHS(Sat, Hu, SatDifference))
+        Return (IHS(Inten, Hu, Sat))
     End Function
 
 End Module

@@ -148,12 +148,12 @@ Module GPlotCode
     ''' function.
     ''' </summary>
     Sub GetG(ByVal Zr As Double, ByVal Zi As Double, ByRef Wr As Double, ByRef Wi As Double)
-        Dim Lnmod1, Zmod, Part1Mod, Lnmod, Phase, Part1Phase, Delmod, Delphase, DelZr, DelZi As Double
+        Dim Lnmod1, Zmod, A1Mod, Lnmod, Phase, A1Phase, Delmod, Delphase, DelZr, DelZi As Double
         Dim n, Count As Integer
 
-        Part1Mod = Math.Sqrt(A1r * A1r + A1i * A1i)
-        Lnmod1 = Math.Log(Part1Mod)
-        Part1Phase = NewParse.Phase(A1r, A1i)
+        A1Mod = Math.Sqrt(A1r * A1r + A1i * A1i)
+        Lnmod1 = Math.Log(A1Mod)
+        A1Phase = NewParse.Phase(A1r, A1i)
 
         Zmod = Math.Sqrt(Zr * Zr + Zi * Zi)
         Lnmod = Math.Log(Zmod)
@@ -165,7 +165,7 @@ Module GPlotCode
         If Zmod > 0 Then n = CInt(Int((Lnmod - LnEps) / Lnmod1) + 1)
 
         Delmod = Lnmod - n * Lnmod1
-        Delphase = Phase - n * Part1Phase
+        Delphase = Phase - n * A1Phase
         '   Reduce the phase to < 2Pi 
         Do While Delphase > 2 * Pi
             Delphase = Delphase - 2 * Pi
@@ -270,8 +270,8 @@ Module GPlotCode
             ' For a cycle, the NCycle-th root of the product of |f'| is shown. Example: |f'| of
             ' 0.5 and 0.2 on a 2-cycle gives sqrt(0.1) = 0.316. Only moduli are used, so the value
             ' is |multiplier|. A zero derivative gives Log(0) = -Infinity and a shown 0.
-            If NCycle1 > 1 Then Deriv = Math.Exp(Math.Log(Deriv) / CType(NCycle1, Double))
-            ImageForm.lblFixed1M.Text = (Str(Math.Round(Deriv, 3)))
+            If NCycle1 > 1 Then Deriv = Math.Exp(Math.Log(Deriv) / NCycle1)
+            ImageForm.lblFixed1M.Text = Str(Math.Round(Deriv, 3))
 
             ' A second cycle is looked for only after a first one has been found.
             FixedCycle2 = GetCycle2(N)
@@ -290,7 +290,7 @@ Module GPlotCode
                     ImageForm.lblFixed2NCycle.Text = NCycle2
                 End If
 
-                H = ImageForm.picFixed2.Height / CType(NCycle2, Double)
+                H = ImageForm.picFixed2.Height / NCycle2
                 ' Plot cycle
                 For I = 1 To NCycle2
                     ' Get max val od Xtwo for plotting
@@ -315,8 +315,8 @@ Module GPlotCode
                     Derivative(Cfr2(I), Cfi2(I), Zrr, Zii)
                     Deriv = Deriv * Math.Sqrt(Zrr * Zrr + Zii * Zii)
                 Next I
-                If NCycle2 > 1 Then Deriv = Math.Exp(Math.Log(Deriv) / CType(NCycle2, Double))
-                ImageForm.lblFixed2M.Text = (Str(Math.Round(Deriv, 3)))
+                If NCycle2 > 1 Then Deriv = Math.Exp(Math.Log(Deriv) / NCycle2)
+                ImageForm.lblFixed2M.Text = Str(Math.Round(Deriv, 3))
             End If
 
             ' Plot cycle
@@ -528,17 +528,16 @@ Module GPlotCode
     ''' the form's control colour. Inside, points with |z| &lt; 1 are black.
     ''' </summary>
     Sub DrawQuickSetZn()
-        Dim Xmin, Ymin, Dx, Rmax, Zmod As Double
+        Dim Wr, Wi, Dx, Rmax, Zmod As Double
         Dim PicBoxwidth, PicBoxheight, Xstart, Ystart, X, Y As Integer
-        Dim R As Boolean
         Dim G As Graphics
         Dim P As Pen
 
-        R = NewParse.Parse(GplotForm.txtZn.Text)
-        NewParse.Evaluate(0, 0, Xmin, Ymin)
+        NewParse.Parse(GplotForm.txtZn.Text)
+        NewParse.Evaluate(0, 0, Wr, Wi)
         Rmax = ZnRmax
 
-        Zmod = Math.Sqrt(Xmin * Xmin + Ymin * Ymin)
+        Zmod = Math.Sqrt(Wr * Wr + Wi * Wi)
         If Rmax < Zmod Then Rmax = Zmod
 
 
@@ -575,8 +574,8 @@ Module GPlotCode
 
         Next Y
 
-        X = CInt(Xmin / Dx + Xstart)
-        Y = CInt(Ystart - Ymin / Dx)
+        X = CInt(Wr / Dx + Xstart)
+        Y = CInt(Ystart - Wi / Dx)
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)
@@ -590,17 +589,16 @@ Module GPlotCode
     ''' Same preview for txtZZn, without the black unit disc.
     ''' </summary>
     Sub DrawQuickSetZZn()
-        Dim Xmin, Ymin, Dx, Rmax, Zmod As Double
+        Dim Wr, Wi, Dx, Rmax, Zmod As Double
         Dim PicBoxwidth, PicBoxheight, Xstart, Ystart, X, Y As Integer
-        Dim R As Boolean
         Dim G As Graphics
         Dim P As Pen
 
-        R = NewParse.Parse(GplotForm.txtZZn.Text)
-        NewParse.Evaluate(0, 0, Xmin, Ymin)
+        NewParse.Parse(GplotForm.txtZZn.Text)
+        NewParse.Evaluate(0, 0, Wr, Wi)
         Rmax = ZZnRmax
 
-        Zmod = Math.Sqrt(Xmin * Xmin + Ymin * Ymin)
+        Zmod = Math.Sqrt(Wr * Wr + Wi * Wi)
         If Rmax < Zmod Then Rmax = Zmod
 
 
@@ -614,7 +612,6 @@ Module GPlotCode
 
         For Y = 0 To PicBoxheight
             For X = 0 To PicBoxwidth - 1
-                Zmod = ((X / Xstart - 1.0#) ^ 2 + (Y / Ystart - 1.0#) ^ 2) * Rmax * Rmax
                 If (X - Xstart) ^ 2 + (Y - Ystart) ^ 2 > Xstart * Xstart Then
 
                     P = New Pen(SystemColors.Control, 1)
@@ -629,8 +626,8 @@ Module GPlotCode
 
         Next Y
 
-        X = CInt(Xmin / Dx + Xstart)
-        Y = CInt(Ystart - Ymin / Dx)
+        X = CInt(Wr / Dx + Xstart)
+        Y = CInt(Ystart - Wi / Dx)
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)
@@ -645,17 +642,16 @@ Module GPlotCode
     ''' Same preview for txtZd, without the black unit disc.
     ''' </summary>
     Sub DrawQuickSetZd()
-        Dim Xmin, Ymin, Dx, Rmax, Zmod As Double
+        Dim Wr, Wi, Dx, Rmax, Zmod As Double
         Dim PicBoxwidth, PicBoxheight, Xstart, Ystart, X, Y As Integer
-        Dim R As Boolean
         Dim G As Graphics
         Dim P As Pen
 
-        R = NewParse.Parse(GplotForm.txtZd.Text)
-        NewParse.Evaluate(0, 0, Xmin, Ymin)
+        NewParse.Parse(GplotForm.txtZd.Text)
+        NewParse.Evaluate(0, 0, Wr, Wi)
         Rmax = ZdRmax
 
-        Zmod = Math.Sqrt(Xmin * Xmin + Ymin * Ymin)
+        Zmod = Math.Sqrt(Wr * Wr + Wi * Wi)
         If Rmax < Zmod Then Rmax = Zmod
 
 
@@ -669,7 +665,6 @@ Module GPlotCode
 
         For Y = 0 To PicBoxheight
             For X = 0 To PicBoxwidth - 1
-                Zmod = ((X / Xstart - 1.0#) ^ 2 + (Y / Ystart - 1.0#) ^ 2) * Rmax * Rmax
                 If (X - Xstart) ^ 2 + (Y - Ystart) ^ 2 > Xstart * Xstart Then
 
                     P = New Pen(SystemColors.Control, 1)
@@ -684,8 +679,8 @@ Module GPlotCode
 
         Next Y
 
-        X = CInt(Xmin / Dx + Xstart)
-        Y = CInt(Ystart - Ymin / Dx)
+        X = CInt(Wr / Dx + Xstart)
+        Y = CInt(Ystart - Wi / Dx)
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)
@@ -699,17 +694,16 @@ Module GPlotCode
     ''' Same preview for txtZZd, without the black unit disc.
     ''' </summary>
     Sub DrawQuickSetZZd()
-        Dim Xmin, Ymin, Dx, Rmax, Zmod As Double
+        Dim Wr, Wi, Dx, Rmax, Zmod As Double
         Dim PicBoxwidth, PicBoxheight, Xstart, Ystart, X, Y As Integer
-        Dim R As Boolean
         Dim G As Graphics
         Dim P As Pen
 
-        R = NewParse.Parse(GplotForm.txtZZd.Text)
-        NewParse.Evaluate(0, 0, Xmin, Ymin)
+        NewParse.Parse(GplotForm.txtZZd.Text)
+        NewParse.Evaluate(0, 0, Wr, Wi)
 
         Rmax = ZZdRmax
-        Zmod = Math.Sqrt(Xmin * Xmin + Ymin * Ymin)
+        Zmod = Math.Sqrt(Wr * Wr + Wi * Wi)
         If Rmax < Zmod Then Rmax = Zmod
 
 
@@ -723,7 +717,6 @@ Module GPlotCode
 
         For Y = 0 To PicBoxheight
             For X = 0 To PicBoxwidth - 1
-                Zmod = ((X / Xstart - 1.0#) ^ 2 + (Y / Ystart - 1.0#) ^ 2) * Rmax * Rmax
                 If (X - Xstart) ^ 2 + (Y - Ystart) ^ 2 > Xstart * Xstart Then
 
                     P = New Pen(SystemColors.Control, 1)
@@ -738,8 +731,8 @@ Module GPlotCode
 
         Next Y
 
-        X = CInt(Xmin / Dx + Xstart)
-        Y = CInt(Ystart - Ymin / Dx)
+        X = CInt(Wr / Dx + Xstart)
+        Y = CInt(Ystart - Wi / Dx)
         P = New Pen(Color.Red, 2)
 
         G.DrawLine(P, X - 1, Y, X + 1, Y)

@@ -122,20 +122,19 @@ Public Class GplotForm
         CenterStr = txtCenter.Text
         HeightStr = txtHeight.Text
         Dim HeightIm As Double
-        Dim result As Boolean
         ' The Parse result is ignored. Evaluate at 0 gives the constant value of each typed
         ' expression, and only the real part of the height is kept.
-        result = Parse(txtHeight.Text)
+        Parse(txtHeight.Text)
         Evaluate(0.0, 0.0, PicHeight, HeightIm)
-        result = Parse(txtCenter.Text)
+        Parse(txtCenter.Text)
         Evaluate(0.0, 0.0, CZr, CZi)
-        result = Parse(txtZZn.Text)
+        Parse(txtZZn.Text)
         Evaluate(0.0, 0.0, A2r, A2i)
-        result = Parse(txtZn.Text)
+        Parse(txtZn.Text)
         Evaluate(0.0, 0.0, A1r, A1i)
-        result = Parse(txtZZd.Text)
+        Parse(txtZZd.Text)
         Evaluate(0.0, 0.0, B2r, B2i)
-        result = Parse(txtZd.Text)
+        Parse(txtZd.Text)
         Evaluate(0.0, 0.0, B1r, B1i)
         Me.Text = "GPlot - drawing"
         Dim g1 = Graphics.FromImage(HiddenGraph)
@@ -171,7 +170,6 @@ Public Class GplotForm
         PlotAbort = True
         Dim MyRound As Integer = 5
         Dim ThisR As Double
-        Dim Rstr As String
         Dim Istr As String
         Dim ThisTheta As Double
         Dim StateName As String
@@ -201,7 +199,6 @@ Public Class GplotForm
             ei = Math.Round(ThisR * Math.Sin(ThisTheta), MyRound)
             ' Str gives non-negative numbers a leading space instead of a sign, so only a
             ' non-negative imaginary part needs the "+" added.
-            Rstr = Str(er)
             Istr = Str(ei)
             If ei >= 0 Then Istr = "+" & Istr
             StateName = Str(er) & Istr & "I"
@@ -223,7 +220,6 @@ Public Class GplotForm
         Else
             er = Math.Round(ThisR * Math.Cos(ThisTheta), MyRound)
             ei = Math.Round(ThisR * Math.Sin(ThisTheta), MyRound)
-            Rstr = Str(er)
             Istr = Str(ei)
             If ei >= 0 Then Istr = "+" & Istr
             StateName = Str(er) & Istr & "I"
@@ -242,7 +238,6 @@ Public Class GplotForm
         Else
             er = Math.Round(ThisR * Math.Cos(ThisTheta), MyRound)
             ei = Math.Round(ThisR * Math.Sin(ThisTheta), MyRound)
-            Rstr = Str(er)
             Istr = Str(ei)
             If ei >= 0 Then Istr = "+" & Istr
             StateName = Str(er) & Istr & "I"
@@ -261,7 +256,6 @@ Public Class GplotForm
         Else
             er = Math.Round(ThisR * Math.Cos(ThisTheta), MyRound)
             ei = Math.Round(ThisR * Math.Sin(ThisTheta), MyRound)
-            Rstr = Str(er)
             Istr = Str(ei)
             If ei >= 0 Then Istr = "+" & Istr
             StateName = Str(er) & Istr & "I"
@@ -298,12 +292,12 @@ Public Class GplotForm
             sw.WriteLine("N1=" & A1Str)
             sw.WriteLine("D2=" & B2Str)
             sw.WriteLine("D1=" & B1Str)
-            Dim Centerstr As String
+            Dim PolarCenter As String
             ' The centre is always written in polar form from the parsed values, whatever the
             ' display setting, so reopening gives the same point.
-            Centerstr = Format(Math.Sqrt(CZr * CZr + CZi * CZi), "#########0.0#########") & "*exp("
-            Centerstr = Centerstr & Format(Phase(CZr, CZi), "##0.0###") & "I)"
-            sw.WriteLine("Center=" & Centerstr)
+            PolarCenter = Format(Math.Sqrt(CZr * CZr + CZi * CZi), "#########0.0#########") & "*exp("
+            PolarCenter = PolarCenter & Format(Phase(CZr, CZi), "##0.0###") & "I)"
+            sw.WriteLine("Center=" & PolarCenter)
             sw.WriteLine("Height=" & Str(PicHeight))
             sw.Close()
             sw.Dispose()
@@ -692,10 +686,9 @@ Public Class GplotForm
     End Sub
 
     Private Sub picQuickSetZZd_Click_1(sender As Object, e As EventArgs) Handles picQuickSetZZd.Click
-        Dim result As Boolean
         Dim zR As Double
         Dim zI As Double
-        result = Parse(txtZZd.Text)
+        Parse(txtZZd.Text)
         Evaluate(0.0, 0.0, zR, zI)
         Dim Rmax As Double = ZZdRmax
         Dim HmaxMod As Double = Math.Sqrt(zR * zR + zI * zI)
@@ -714,14 +707,12 @@ Public Class GplotForm
         HmaxMod = Math.Sqrt(qr * qr + qi * qi)
         If HmaxMod <= Rmax Then
             Dim Theta As Double = Phase(qr, qi)
-            Dim strQr As String
             Dim strQi As String
             Dim StateName As String
             If PolarCoordinates = True Then
                 StateName = Format(Math.Round(HmaxMod, 3), "##0.0##") & "*exp("
                 StateName = StateName & Format(Math.Round(Theta, 3), "#0.0##") & "I)"
             Else
-                strQr = Str(qr)
                 strQi = Str(qi)
                 If qi >= 0 Then strQi = "+" & strQi
                 StateName = Str(qr) & strQi & "I"
@@ -738,10 +729,9 @@ Public Class GplotForm
     End Sub
 
     Private Sub picQuickSetZd_Click_1(sender As Object, e As EventArgs) Handles picQuickSetZd.Click
-        Dim result As Boolean
         Dim zR As Double
         Dim zI As Double
-        result = Parse(txtZd.Text)
+        Parse(txtZd.Text)
         Evaluate(0.0, 0.0, zR, zI)
         Dim Rmax As Double = ZdRmax
         Dim HmaxMod As Double = Math.Sqrt(zR * zR + zI * zI)
@@ -760,14 +750,12 @@ Public Class GplotForm
         HmaxMod = Math.Sqrt(qr * qr + qi * qi)
         If HmaxMod <= Rmax Then
             Dim Theta As Double = Phase(qr, qi)
-            Dim strQr As String
             Dim strQi As String
             Dim StateName As String
             If PolarCoordinates = True Then
                 StateName = Format(Math.Round(HmaxMod, 3), "##0.0##") & "*exp("
                 StateName = StateName & Format(Math.Round(Theta, 3), "#0.0##") & "I)"
             Else
-                strQr = Str(qr)
                 strQi = Str(qi)
                 If qi >= 0 Then strQi = "+" & strQi
                 StateName = Str(qr) & strQi & "I"
@@ -784,10 +772,9 @@ Public Class GplotForm
     End Sub
 
     Private Sub picQuickSetZZn_Click_1(sender As Object, e As EventArgs) Handles picQuickSetZZn.Click
-        Dim result As Boolean
         Dim zR As Double
         Dim zI As Double
-        result = Parse(txtZZn.Text)
+        Parse(txtZZn.Text)
         Evaluate(0.0, 0.0, zR, zI)
         Dim Rmax As Double = ZZnRmax
         Dim HmaxMod As Double = Math.Sqrt(zR * zR + zI * zI)
@@ -814,14 +801,12 @@ Public Class GplotForm
         ' Clicks in the pad corners, outside the disc of radius Rmax, are ignored.
         If HmaxMod <= Rmax Then
             Dim Theta As Double = Phase(qr, qi)
-            Dim strQr As String
             Dim strQi As String
             Dim StateName As String
             If PolarCoordinates = True Then
                 StateName = Format(Math.Round(HmaxMod, 3), "##0.0##") & "*exp("
                 StateName = StateName & Format(Math.Round(Theta, 3), "#0.0##") & "I)"
             Else
-                strQr = Str(qr)
                 strQi = Str(qi)
                 If qi >= 0 Then strQi = "+" & strQi
                 StateName = Str(qr) & strQi & "I"
@@ -838,10 +823,9 @@ Public Class GplotForm
     End Sub
 
     Private Sub picQuickSetZn_Click_1(sender As Object, e As EventArgs) Handles picQuickSetZn.Click
-        Dim result As Boolean
         Dim zR As Double
         Dim zI As Double
-        result = Parse(txtZn.Text)
+        Parse(txtZn.Text)
         Evaluate(0.0, 0.0, zR, zI)
         Dim Rmax As Double = ZnRmax
         Dim HmaxMod As Double = Math.Sqrt(zR * zR + zI * zI)
@@ -862,14 +846,12 @@ Public Class GplotForm
         ' when txtZn loses focus.
         If HmaxMod <= Rmax And HmaxMod > 1.0 Then
             Dim Theta As Double = Phase(qr, qi)
-            Dim strQr As String
             Dim strQi As String
             Dim StateName As String
             If PolarCoordinates = True Then
                 StateName = Format(Math.Round(HmaxMod, 3), "##0.0##") & "*exp("
                 StateName = StateName & Format(Math.Round(Theta, 3), "#0.0##") & "I)"
             Else
-                strQr = Str(qr)
                 strQi = Str(qi)
                 If qi >= 0 Then strQi = "+" & strQi
                 StateName = Str(qr) & strQi & "I"
@@ -896,8 +878,7 @@ Public Class GplotForm
     Private Sub txtZn_LostFocus1(sender As Object, e As EventArgs) Handles txtZn.LostFocus
         Dim zr As Double
         Dim zi As Double
-        Dim result As Boolean
-        result = Parse(txtZn.Text)
+        Parse(txtZn.Text)
         Evaluate(0.0, 0.0, zr, zi)
         ' An A1 of modulus 1 or less is replaced by 1.1. Comparing the squared modulus avoids a
         ' square root.
@@ -939,9 +920,6 @@ Public Class GplotForm
         txtImageWidth.Text = HiddenWidth
         txtImageHeight.Text = HiddenHeight
 
-        txtImageWidth.Text = HiddenWidth
-        txtImageHeight.Text = HiddenHeight
-
         ImageForm.Width = 300
         ImageForm.Height = 195 + 345
         ImageForm.picComplexImage.Width = HiddenWidth
@@ -961,8 +939,6 @@ Public Class GplotForm
         If HiddenHeight < 1 Then HiddenHeight = 1
         If HiddenWidth > 4000 Then HiddenWidth = 4000
         If HiddenHeight > 4000 Then HiddenHeight = 4000
-        txtImageWidth.Text = Str(HiddenWidth)
-        txtImageHeight.Text = Str(HiddenHeight)
 
         HiddenGraph.Dispose()
         HiddenGraph = New Bitmap(HiddenWidth, HiddenHeight, Imaging.PixelFormat.Format24bppRgb)

@@ -45,11 +45,6 @@ Public Class ImageForm
 
         On Error Resume Next
 
-        Dim X1, Y1 As Integer
-
-        X1 = e.X
-        Y1 = e.Y
-
         Dim ZG As String
 
         Dim GCMouse As Double
@@ -58,35 +53,35 @@ Public Class ImageForm
         ' Dx, Dy and the bounds are only meaningful once a plot is defined.
         If Not PlotDef Then Exit Sub
 
-        Dim B1, A1 As Double
+        Dim Zr, Zi As Double
 
         ' The +0.5 samples the pixel centre, and Y is subtracted from Yhigh because screen rows
-        ' grow downward. With X1 = 0, A1 = Xlow + 0.5*Dx.
-        A1 = Xlow + (X1 + 0.5) * Dx
-        B1 = Yhigh - (Y1 + 0.5) * Dy
+        ' grow downward. With e.X = 0, Zr = Xlow + 0.5*Dx.
+        Zr = Xlow + (e.X + 0.5) * Dx
+        Zi = Yhigh - (e.Y + 0.5) * Dy
 
         ZG = ""
 
         If PolarCoordinates Then
-            ZG = Format(Math.Sqrt(A1 * A1 + B1 * B1), "#########0.0######") & "*exp("
-            ZG = ZG & Format(Phase(A1, B1), "##0.0###") & "I)"
+            ZG = Format(Math.Sqrt(Zr * Zr + Zi * Zi), "#########0.0######") & "*exp("
+            ZG = ZG & Format(Phase(Zr, Zi), "##0.0###") & "I)"
         Else
             ' A zero imaginary part is left out. Format already puts "-" on negatives, so "+" is
             ' added only otherwise, e.g. 1.5 and -2 give "1.5-2.0I".
-            If Not (B1 = 0) Then
-                ZG = Format(B1, "#########0.0######") & "I"
+            If Not (Zi = 0) Then
+                ZG = Format(Zi, "#########0.0######") & "I"
                 If Not (Mid(ZG, 1, 1) = "-") Then
                     ZG = "+" & ZG
                 End If
             End If
 
-            ZG = Format(A1, "#########0.0######") & ZG
+            ZG = Format(Zr, "#########0.0######") & ZG
         End If
 
         ' Kept so a double-click re-centres on the last hovered point.
         MouseLocation = ZG
 
-        GetG(A1, B1, GRMouse, GCMouse)
+        GetG(Zr, Zi, GRMouse, GCMouse)
 
         ZG = ""
 
@@ -114,7 +109,7 @@ Public Class ImageForm
     Private Sub picComplexImage_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picComplexImage.MouseUp
         XDrag2 = e.X
         YDrag2 = e.Y
-        Dim B1 As String
+        Dim CenterText As String
         ' A move of more than 3 pixels (|dx| + |dy|) counts as a drag. A smaller move falls
         ' through so a click does not re-plot.
         If Math.Abs(XDrag2 - XDrag1) + Math.Abs(YDrag2 - YDrag1) > 3 Then
@@ -124,24 +119,24 @@ Public Class ImageForm
             CZr += Dx * (XDrag1 - XDrag2)
             ' The sign is reversed against CZr because screen Y grows downward.
             CZi -= Dy * (YDrag1 - YDrag2)
-            B1 = ""
+            CenterText = ""
             If PolarCoordinates Then
-                B1 = Format(Math.Sqrt(CZr * CZr + CZi * CZi), "#########0.0#########") & "*exp("
-                B1 = B1 & Format(Phase(CZr, CZi), "##0.0###") & "I)"
+                CenterText = Format(Math.Sqrt(CZr * CZr + CZi * CZi), "#########0.0#########") & "*exp("
+                CenterText = CenterText & Format(Phase(CZr, CZi), "##0.0###") & "I)"
 
             Else
 
                 If Not CZi = 0 Then
-                    B1 = Format(CZi, "#########0.0#########") & "I"
+                    CenterText = Format(CZi, "#########0.0#########") & "I"
 
-                    If Not (Mid(B1, 1, 1) = "-") Then
-                        B1 = "+" & B1
+                    If Not (Mid(CenterText, 1, 1) = "-") Then
+                        CenterText = "+" & CenterText
                     End If
                 End If
 
-                B1 = Format(CZr, "#########0.0#########") & B1
+                CenterText = Format(CZr, "#########0.0#########") & CenterText
             End If
-            GplotForm.txtCenter.Text = B1
+            GplotForm.txtCenter.Text = CenterText
             GplotForm.mnuPlot.PerformClick()
 
         End If
@@ -167,8 +162,8 @@ Public Class ImageForm
 
     Private Sub picFixed1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picFixed1.MouseMove
 
-        Dim L1 As Integer
-        Dim B1 As String
+        Dim Band As Integer
+        Dim PointText As String
         Dim CFi, CFr As Double
 
         If PlotDef Then
@@ -177,42 +172,42 @@ Public Class ImageForm
             ' The strip is split into NCycle1 equal bands. Int truncation can leave spare pixels
             ' at the bottom, e.g. height 400 and NCycle1 154 give bands of 2 px, so e.Y 399 yields
             ' 199.
-            L1 = Int(picFixed1.Height / NCycle1)
-            L1 = Int(e.Y / L1)
+            Band = Int(picFixed1.Height / NCycle1)
+            Band = Int(e.Y / Band)
 
             ' This clamps those leftover bottom pixels onto the last point.
-            If L1 >= NCycle1 Then L1 = NCycle1 - 1
+            If Band >= NCycle1 Then Band = NCycle1 - 1
             ' A drag held above the strip gives a negative Y, clamped onto the first point.
-            If L1 < 0 Then L1 = 0
+            If Band < 0 Then Band = 0
 
             ' Cfr1 and Cfi1 are read from 1, so band 0 maps to element 1.
-            CFr = Cfr1(L1 + 1)
-            CFi = Cfi1(L1 + 1)
+            CFr = Cfr1(Band + 1)
+            CFi = Cfi1(Band + 1)
 
-            B1 = ""
+            PointText = ""
             If PolarCoordinates Then
-                B1 = Format(Math.Sqrt(CFr * CFr + CFi * CFi), "#########0.0#########") & "*exp("
-                B1 = B1 & Format(Phase(CFr, CFi), "##0.0#####") & "I)"
+                PointText = Format(Math.Sqrt(CFr * CFr + CFi * CFi), "#########0.0#########") & "*exp("
+                PointText = PointText & Format(Phase(CFr, CFi), "##0.0#####") & "I)"
 
             Else
                 If Not CFi = 0 Then
-                    B1 = Format(CFi, "#########0.0#########") & "I"
+                    PointText = Format(CFi, "#########0.0#########") & "I"
 
-                    If Not (Mid(B1, 1, 1) = "-") Then
-                        B1 = "+" & B1
+                    If Not (Mid(PointText, 1, 1) = "-") Then
+                        PointText = "+" & PointText
                     End If
                 End If
 
-                B1 = Format(CFr, "#########0.0#########") & B1
+                PointText = Format(CFr, "#########0.0#########") & PointText
             End If
 
             ' A single point is labelled as a fixed point instead of being numbered.
             If NCycle1 = 1 Then
                 lblImageData1.Text = "Fixed Point"
-                lblImageData2.Text = B1
+                lblImageData2.Text = PointText
             Else
-                lblImageData1.Text = "Point #" & Str(L1 + 1)
-                lblImageData2.Text = B1
+                lblImageData1.Text = "Point #" & Str(Band + 1)
+                lblImageData2.Text = PointText
 
             End If
 
@@ -238,46 +233,46 @@ Public Class ImageForm
 
     Private Sub picFixed2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picFixed2.MouseMove
 
-        Dim L1 As Integer
-        Dim B1 As String
+        Dim Band As Integer
+        Dim PointText As String
         Dim CFi, CFr As Double
 
         If PlotDef Then
 
             ' Same banding as picFixed1, using NCycle2 and Cfr2/Cfi2.
-            L1 = Int(picFixed2.Height / NCycle2)
-            L1 = Int(e.Y / L1)
+            Band = Int(picFixed2.Height / NCycle2)
+            Band = Int(e.Y / Band)
 
-            If L1 >= NCycle2 Then L1 = NCycle2 - 1
-            If L1 < 0 Then L1 = 0
+            If Band >= NCycle2 Then Band = NCycle2 - 1
+            If Band < 0 Then Band = 0
 
 
-            CFr = Cfr2(L1 + 1)
-            CFi = Cfi2(L1 + 1)
+            CFr = Cfr2(Band + 1)
+            CFi = Cfi2(Band + 1)
 
-            B1 = ""
+            PointText = ""
             If PolarCoordinates Then
-                B1 = Format(Math.Sqrt(CFr * CFr + CFi * CFi), "#########0.0#########") & "*exp("
-                B1 = B1 & Format(Phase(CFr, CFi), "##0.0#####") & "I)"
+                PointText = Format(Math.Sqrt(CFr * CFr + CFi * CFi), "#########0.0#########") & "*exp("
+                PointText = PointText & Format(Phase(CFr, CFi), "##0.0#####") & "I)"
 
             Else
                 If Not CFi = 0 Then
-                    B1 = Format(CFi, "#########0.0#########") & "I"
+                    PointText = Format(CFi, "#########0.0#########") & "I"
 
-                    If Not (Mid(B1, 1, 1) = "-") Then
-                        B1 = "+" & B1
+                    If Not (Mid(PointText, 1, 1) = "-") Then
+                        PointText = "+" & PointText
                     End If
                 End If
 
-                B1 = Format(CFr, "#########0.0#########") & B1
+                PointText = Format(CFr, "#########0.0#########") & PointText
             End If
 
             If NCycle2 = 1 Then
                 lblImageData1.Text = "Fixed Point"
-                lblImageData2.Text = B1
+                lblImageData2.Text = PointText
             Else
-                lblImageData1.Text = "Point #" & Str(L1 + 1)
-                lblImageData2.Text = B1
+                lblImageData1.Text = "Point #" & Str(Band + 1)
+                lblImageData2.Text = PointText
 
             End If
 
